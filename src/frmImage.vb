@@ -42,6 +42,87 @@ Public Class frmImage
         InitializeComponent()
         AddHandler RawImage.MouseDown, AddressOf RawImage_MouseDown
         AddHandler RawImage.MouseMove, AddressOf RawImage_MouseMove
+        userSettings = New UserSettings
+        userSettings.LoadUserSettings()
+        LinePen = New Pen() {New Pen(Color.Black) With {.DashStyle = DashStyle.Dash}, New Pen(Color.White) With {.DashStyle = DashStyle.Dash}}
+        ReDim Adornments(7)
+        ActiveAdornment = -1
+        DragRect = New RectangleF(0, 0, 96, 96)
+        SetAdornments()
+    End Sub
+
+    'Column (0 left, 1 middle, 2 right) and row (0 top, 1 middle, 2 bottom) of each adornment, in
+    'the order that SetAdornmentCursor gives: clockwise from the top-left corner
+    Private Shared ReadOnly AdornmentColumn() As Integer = {0, 1, 2, 2, 2, 1, 0, 0}
+    Private Shared ReadOnly AdornmentRow() As Integer = {0, 0, 0, 1, 2, 2, 2, 1}
+
+    Private Sub SetAdornments()
+        Dim xs() As Single = {DragRect.Left, DragRect.Left + DragRect.Width / 2, DragRect.Right}
+        Dim ys() As Single = {DragRect.Top, DragRect.Top + DragRect.Height / 2, DragRect.Bottom}
+        For i As Integer = 0 To 7
+            Adornments(i) = New RectangleF(xs(AdornmentColumn(i)) - 3, ys(AdornmentRow(i)) - 3, 6, 6)
+        Next
+    End Sub
+
+    Private Sub RawImage_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        MousePos = e.Location
+        If userSettings.ImageSelectionMode = CommonFunctions.ImageSelectionMode.FixedSize Then
+            ' A fixed-size selection only moves, and it takes the size saved in the options.
+            DragRect.Size = New SizeF(userSettings.ImageSelectionModeWidth, userSettings.ImageSelectionModeHeight)
+            RectDragging = MouseInRect
+        ElseIf ActiveAdornment <> -1 Then
+            RectResizing = True
+        Else
+            RectDragging = MouseInRect
+        End If
+    End Sub
+
+    Private Sub RawImage_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Dim wasInRect As Boolean = MouseInRect
+        Dim wasAdornment As Integer = ActiveAdornment
+        If RectDragging Then
+            DragRect.Offset(e.X - MousePos.X, e.Y - MousePos.Y)
+        ElseIf RectResizing Then
+            ResizeSelection(e.X - MousePos.X, e.Y - MousePos.Y)
+        Else
+            ActiveAdornment = Array.FindIndex(Adornments, Function(r) r.Contains(e.Location))
+            MouseInRect = ActiveAdornment <> -1 OrElse DragRect.Contains(e.Location)
+            SetAdornmentCursor()
+        End If
+        MousePos = e.Location
+        If RectDragging Or RectResizing Or wasInRect <> MouseInRect Or wasAdornment <> ActiveAdornment Then
+            SetAdornments()
+            RawImage.Refresh()
+            DrawSelection()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Moves the active adornment's edges by the pointer's travel. In fixed-ratio mode the height
+    ''' follows the width, except on the top and bottom adornments, where the width follows the
+    ''' height.
+    ''' </summary>
+    Private Sub ResizeSelection(ByVal dx As Integer, ByVal dy As Integer)
+        Dim left As Single = DragRect.Left, top As Single = DragRect.Top
+        Dim right As Single = DragRect.Right, bottom As Single = DragRect.Bottom
+        Dim column As Integer = AdornmentColumn(ActiveAdornment)
+        Dim row As Integer = AdornmentRow(ActiveAdornment)
+        If column = 0 Then left += dx
+        If column = 2 Then right += dx
+        If row = 0 Then top += dy
+        If row = 2 Then bottom += dy
+        If userSettings.ImageSelectionMode = CommonFunctions.ImageSelectionMode.FixedRatio Then
+            Dim ratio As Single = CSng(userSettings.ImageSelectionModeFixedRatioX / userSettings.ImageSelectionModeFixedRatioY)
+            If column = 1 Then
+                right = left + (bottom - top) * ratio
+            ElseIf row = 0 Then
+                top = bottom - (right - left) / ratio
+            Else
+                bottom = top + (right - left) / ratio
+            End If
+        End If
+        DragRect = RectangleF.FromLTRB(left, top, right, bottom)
     End Sub
 
     Private Sub frmImage_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
