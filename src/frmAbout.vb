@@ -42,7 +42,7 @@ Public Class frmAbout
         ' The revision number equals no of half seconds passed since midnight
         BuildDate = BuildDate.AddSeconds(ver.Revision * 2)
         ' Adjust for daylight savings
-        If TimeZone.IsDaylightSavingTime(Now, TimeZone.CurrentTimeZone.GetDaylightChanges(Now.Year)) Then
+        If TimeZone.IsDaylightSavingTime(BuildDate, TimeZone.CurrentTimeZone.GetDaylightChanges(BuildDate.Year)) Then
             BuildDate = BuildDate.AddHours(1)
         End If
 

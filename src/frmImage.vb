@@ -204,9 +204,8 @@ Public Class frmImage
                 cropWidth = Me.RawImage.Image.Size.Width
                 cropHeight = Me.RawImage.Image.Size.Height
             End If
-            ' A zero or negative width leaves the current preview unchanged. Height is not
-            ' checked.
-            If cropWidth < 1 Then Exit Sub
+            ' A zero or negative width or height leaves the current preview unchanged.
+            If cropWidth < 1 Or cropHeight < 1 Then Exit Sub
 
             Dim zoomRatio As Double = 1
             ' The longer side is scaled to 96 and the aspect ratio is kept. For example, 300x200
@@ -254,6 +253,9 @@ Public Class frmImage
                     grZoomed.DrawString("Quatafen Demo", smallFontMuNcw, BackBrush, 3, 2)
                     grZoomed.DrawString("Demo", largeFontMuNcw, BackBrush, 3, 44)
                 End If
+                grZoomed.Dispose()
+                grCropped.Dispose()
+                cropBitmap.Dispose()
 
                 ' From here on the scaled bitmap is the result.
                 cropBitmap = zoomBitmap
@@ -264,6 +266,11 @@ Public Class frmImage
                     grCropped.DrawString("Demo", largeFontMuNcw, BackBrush, 3, 44)
                 End If
             End If
+            grCropped.Dispose()
+            rawBitmap.Dispose()
+            BackBrush.Dispose()
+            smallFontMuNcw.Dispose()
+            largeFontMuNcw.Dispose()
 
             If Not (cropBitmap Is Nothing) Then
                 frmMain.imgThumbnailPhoto.Image = cropBitmap
@@ -330,5 +337,6 @@ Public Class frmImage
             MyGraphics.FillRectangles(Brushes.White, Adornments)
             MyGraphics.DrawRectangles(Pens.Black, Adornments)
         End If
+        MyGraphics.Dispose()
     End Sub
 End Class

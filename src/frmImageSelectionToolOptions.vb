@@ -36,8 +36,8 @@ Public Class frmImageSelectionToolOptions
 
                 Me.txtImageSelectionRatioX.Enabled = False
                 Me.txtImageSelectionRatioY.Enabled = False
-                Me.txtImageSelectionHeight.Enabled = False
-                Me.txtImageSelectionWidth.Enabled = False
+                Me.txtImageSelectionHeight.Enabled = True
+                Me.txtImageSelectionWidth.Enabled = True
             End If
 
             ' Filled for every mode, so switching mode later shows the stored values.
@@ -65,8 +65,8 @@ Public Class frmImageSelectionToolOptions
         If chkSelectionModeFixedSize.Checked = True Then
             Me.txtImageSelectionRatioX.Enabled = False
             Me.txtImageSelectionRatioY.Enabled = False
-            Me.txtImageSelectionHeight.Enabled = False
-            Me.txtImageSelectionWidth.Enabled = False
+            Me.txtImageSelectionHeight.Enabled = True
+            Me.txtImageSelectionWidth.Enabled = True
 
             userSettings.ImageSelectionMode = CommonFunctions.ImageSelectionMode.FixedSize
         End If
@@ -84,15 +84,22 @@ Public Class frmImageSelectionToolOptions
     End Sub
 
     ''' <summary>
-    ''' All four boxes are read even when disabled, so every value is saved whatever the mode. CInt
-    ''' throws on empty or non-numeric text, and then nothing is saved.
+    ''' All four boxes are read even when disabled, so every value is saved whatever the mode. On
+    ''' empty or non-numeric text nothing is saved, and the dialog stays open to correct it.
     ''' </summary>
     Private Sub btnSaveSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveSettings.Click
         'Save user settings ... close dialog
-        userSettings.ImageSelectionModeFixedRatioX = CInt(Me.txtImageSelectionRatioX.Text)
-        userSettings.ImageSelectionModeFixedRatioY = CInt(Me.txtImageSelectionRatioY.Text)
-        userSettings.ImageSelectionModeHeight = CInt(Me.txtImageSelectionHeight.Text)
-        userSettings.ImageSelectionModeWidth = CInt(Me.txtImageSelectionWidth.Text)
+        Try
+            userSettings.ImageSelectionModeFixedRatioX = CInt(Me.txtImageSelectionRatioX.Text)
+            userSettings.ImageSelectionModeFixedRatioY = CInt(Me.txtImageSelectionRatioY.Text)
+            userSettings.ImageSelectionModeHeight = CInt(Me.txtImageSelectionHeight.Text)
+            userSettings.ImageSelectionModeWidth = CInt(Me.txtImageSelectionWidth.Text)
+        Catch ex As Exception
+            MsgBox("(SaveSettings)" & vbNewLine & ex.Message, vbExclamation, "Error")
+            ' Clears the OK that the Save button set, so the dialog does not close.
+            Me.DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
+        End Try
         ' Mode changes made by the radio buttons are persisted here along with the four values.
         userSettings.SaveUserSettings()
         Me.Close()

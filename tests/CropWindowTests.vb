@@ -87,6 +87,9 @@ Public Class CropWindowTests
             options.chkSelectionModeNormal.PerformClick()
             Assert.False(options.txtImageSelectionRatioX.Enabled)
             options.txtImageSelectionRatioX.Text = "4"
+            options.txtImageSelectionRatioY.Text = ""
+            Assert.Equal({"Error"}, CloseForms(AddressOf options.btnSaveSettings.PerformClick))
+            Assert.Equal(DialogResult.None, options.DialogResult)
             options.txtImageSelectionRatioY.Text = "3"
             options.btnSaveSettings.PerformClick()
         End Using
@@ -95,6 +98,7 @@ Public Class CropWindowTests
             Assert.True(options.chkSelectionModeNormal.Checked)
             Assert.Equal("4", options.txtImageSelectionRatioX.Text)
             options.chkSelectionModeFixedSize.PerformClick()
+            Assert.True(options.txtImageSelectionWidth.Enabled)
             options.btnCancel.PerformClick()
         End Using
 
