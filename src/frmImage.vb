@@ -265,8 +265,8 @@ Public Class frmImage
                     grCropped.DrawString("Quatafen Demo", smallFontMuNcw, BackBrush, 3, 2)
                     grCropped.DrawString("Demo", largeFontMuNcw, BackBrush, 3, 44)
                 End If
+                grCropped.Dispose()
             End If
-            grCropped.Dispose()
             rawBitmap.Dispose()
             BackBrush.Dispose()
             smallFontMuNcw.Dispose()
