@@ -220,10 +220,10 @@ Public Class frmImage
 
             End If
 
-            'Define Brush and Font to be used fo the trial version and registraion
+            'Define Brush and Font to be used for the trial version and registration
             Dim BackBrush As SolidBrush = New SolidBrush(Color.WhiteSmoke)
-            Dim smallFontMuNcw As Font = New Font(FontFamily.GenericSansSerif, 9)
-            Dim largeFontMuNcw As Font = New Font(FontFamily.GenericSansSerif, 12)
+            Dim smallFont As Font = New Font(FontFamily.GenericSansSerif, 9)
+            Dim largeFont As Font = New Font(FontFamily.GenericSansSerif, 12)
 
             Dim rect As New Rectangle(cropX, cropY, cropWidth, cropHeight)
             Dim rawBitmap As New Bitmap(RawImage.Image, RawImage.Image.Size.Width, RawImage.Image.Size.Height)
@@ -250,8 +250,8 @@ Public Class frmImage
                 ' pixels.
                 If Not CommonFunctions.IsRegistered() Then
                     'Add "Trial" watermark to resized image and do not allow to save it
-                    grZoomed.DrawString("Quatafen Demo", smallFontMuNcw, BackBrush, 3, 2)
-                    grZoomed.DrawString("Demo", largeFontMuNcw, BackBrush, 3, 44)
+                    grZoomed.DrawString("Quatafen Demo", smallFont, BackBrush, 3, 2)
+                    grZoomed.DrawString("Demo", largeFont, BackBrush, 3, 44)
                 End If
                 grZoomed.Dispose()
                 grCropped.Dispose()
@@ -262,15 +262,15 @@ Public Class frmImage
             Else
                 If Not CommonFunctions.IsRegistered() Then
                     'Add "Trial" watermark to resized image and do not allow to save it
-                    grCropped.DrawString("Quatafen Demo", smallFontMuNcw, BackBrush, 3, 2)
-                    grCropped.DrawString("Demo", largeFontMuNcw, BackBrush, 3, 44)
+                    grCropped.DrawString("Quatafen Demo", smallFont, BackBrush, 3, 2)
+                    grCropped.DrawString("Demo", largeFont, BackBrush, 3, 44)
                 End If
                 grCropped.Dispose()
             End If
             rawBitmap.Dispose()
             BackBrush.Dispose()
-            smallFontMuNcw.Dispose()
-            largeFontMuNcw.Dispose()
+            smallFont.Dispose()
+            largeFont.Dispose()
 
             If Not (cropBitmap Is Nothing) Then
                 frmMain.imgThumbnailPhoto.Image = cropBitmap
