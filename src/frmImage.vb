@@ -295,8 +295,7 @@ Public Class frmImage
     End Sub
 
     Private Sub ToolStripButton1ImageSelectionToolSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1ImageSelectionToolSettings.Click
-        Dim UserSettingsFormResult As DialogResult = frmImageSelectionToolOptions.ShowDialog()
-        If UserSettingsFormResult = Windows.Forms.DialogResult.OK Then
+        If frmImageSelectionToolOptions.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Settings are reloaded only when the options dialog returns OK.
             userSettings.LoadUserSettings()
         End If
